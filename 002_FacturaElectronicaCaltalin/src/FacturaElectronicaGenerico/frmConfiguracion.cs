@@ -8,14 +8,14 @@ namespace FacturaElectronicaGenerico
     public partial class frmConfiguracion : Form
     {
         private ReportViewer Report;
-        private frmFactura frmFactura;
+        private frmPrincipal frmFactura;
 
         
           /// <summary>
           /// Loads the saved company data and print options into the controls. Every setting is
           /// read from the application's appSettings.
           /// </summary>
-          public frmConfiguracion(ReportViewer Report,frmFactura frmFactura)
+          public frmConfiguracion(ReportViewer Report,frmPrincipal frmFactura)
           {
               
               this.Report = Report;

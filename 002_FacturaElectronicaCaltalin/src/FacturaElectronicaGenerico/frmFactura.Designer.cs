@@ -1,6 +1,6 @@
 namespace FacturaElectronicaGenerico
 {
-    partial class frmFactura
+    partial class frmPrincipal
     {
         private System.ComponentModel.IContainer components = null;
 
@@ -17,7 +17,7 @@ namespace FacturaElectronicaGenerico
 
         private void InitializeComponent()
         {
-            System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager( typeof( frmFactura ) );
+            System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager( typeof( frmPrincipal ) );
             this.reportViewerFactura = new Microsoft.Reporting.WinForms.ReportViewer();
             this.pictImprimir = new System.Windows.Forms.PictureBox();
             this.btnConfiguracion = new System.Windows.Forms.PictureBox();

@@ -6,7 +6,7 @@ using FacturaElectronica ;
 
 namespace FacturaElectronicaGenerico
 {
-    public partial class frmFactura : Form
+    public partial class frmPrincipal : Form
     {
 
         #region "Variables Globales"
@@ -17,7 +17,7 @@ namespace FacturaElectronicaGenerico
 
         #region "Constructores"
         
-        public frmFactura( Factura Factura, string Version )
+        public frmPrincipal( Factura Factura, string Version )
         {
             InitializeComponent();
 

@@ -1,0 +1,9 @@
+#!/usr/bin/env bash
+# The test command: builds the solution and runs every test project under Xvfb, with the decimal
+# comma (es_AR) and backslash paths (MONO_IOMAP) that the program runs with.
+set -euo pipefail
+cd "$(dirname "$0")/.."
+export MONO_IOMAP=all LANG=es_AR.UTF-8
+dotnet build FacturaElectronica.sln
+rm -rf TestResults
+xvfb-run -a dotnet test FacturaElectronica.sln --no-build --results-directory TestResults --logger trx
