@@ -7,7 +7,8 @@ using System.Threading;
 namespace FacturaElectronica.Tests
 {
     /// <summary>
-    /// A temporary working folder that holds export files in the rowset form the readers expect.
+    /// A temporary working folder, as the program runs in: the report definitions and export files in
+    /// the rowset form the readers expect.
     /// </summary>
     public sealed class Exportaciones : IDisposable
     {
@@ -18,6 +19,10 @@ namespace FacturaElectronica.Tests
             Thread.CurrentThread.CurrentCulture = new CultureInfo("es-AR");
             Carpeta = Path.Combine(Path.GetTempPath(), "exportaciones-" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(Carpeta);
+            foreach (string reporte in Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.rdlc"))
+            {
+                File.Copy(reporte, Path.Combine(Carpeta, Path.GetFileName(reporte)));
+            }
             Environment.CurrentDirectory = Carpeta;
         }
 

@@ -1,0 +1,4 @@
+using Xunit;
+
+// The windows share one configuration file and one working folder.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
