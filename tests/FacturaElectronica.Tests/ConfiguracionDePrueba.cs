@@ -7,7 +7,8 @@ using System.Reflection;
 namespace FacturaElectronica.Tests
 {
     /// <summary>
-    /// The tests run on a copy of the program's App.config; this puts the copy back as it was.
+    /// The tests run on a copy of the program's configuration, taken anew for each run; this puts
+    /// the copy back as it was after each test.
     /// </summary>
     public sealed class ConfiguracionDePrueba : IDisposable
     {
@@ -21,6 +22,7 @@ namespace FacturaElectronica.Tests
         /// </summary>
         static ConfiguracionDePrueba()
         {
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FacturaElectronicaGenerico.exe.config"), AppDomain.CurrentDomain.SetupInformation.ConfigurationFile, true);
             FieldInfo sistema = typeof(ConfigurationManager).GetField("configSystem", BindingFlags.NonPublic | BindingFlags.Static);
             IInternalConfigSystem mono = sistema == null ? null : (IInternalConfigSystem)sistema.GetValue(null);
             FieldInfo leida = mono == null ? null : mono.GetType().GetField("cfg", BindingFlags.NonPublic | BindingFlags.Instance);

@@ -1,8 +1,6 @@
 using System;
 using System.Drawing;
 using System.Linq;
-using System.Reflection;
-using System.Windows.Forms;
 using FacturaElectronicaGenerico;
 using Microsoft.Reporting.WinForms;
 using Xunit;
@@ -10,50 +8,8 @@ using ZXing;
 
 namespace FacturaElectronica.Tests
 {
-    public class VentanaFacturaTests : IDisposable
+    public class VentanaFacturaTests : ConVentanaPrincipal
     {
-        private readonly Exportaciones exportaciones = new Exportaciones();
-        private readonly ConfiguracionDePrueba configuracion = new ConfiguracionDePrueba();
-        private frmPrincipal ventana;
-
-        public void Dispose()
-        {
-            if (ventana != null)
-            {
-                ventana.Dispose();
-            }
-            configuracion.Dispose();
-            exportaciones.Dispose();
-        }
-
-        private Exportaciones Escribir(string impresion)
-        {
-            return exportaciones
-                .Escribir("impresion_factura.xml", "NOMBRE_CLIENTE=\"Distribuidora del Sur\" DOMICILIO=\"San Martín 456\" LOCALIDAD=\"Rosario\" CONDICIONIVA=\"Responsable Inscripto\" " +
-                    "DOCUMENTO_NUMERO=\"0001-00001234\" DESCRIPCION=\"Servicios de noviembre\" DOCUMENTO_TIPO_FACTURA=\"A\" NETO_GRAVADO_TOTAL=\"1000\" " +
-                    "NETO_NO_GRAVADO_TOTAL=\"200\" GRAVAMENES_TOTAL=\"50\" IVA_TOTAL=\"210\" FACTURA_TOTAL=\"1460\" CODIGO_BARRAS=\"3012345678900100001741234567890122026122\" " + impresion)
-                .Escribir("datfac.xml", "CPTODESC=\"Orden de compra\" CPTOVALOR=\"OC-4471\"", "CPTODESC=\"Remito\" CPTOVALOR=\"0001-00005678\"")
-                .Escribir("grvfac.xml", "GRVDESC=\"Percepción IIBB\" GRVVALOR=\"50\"")
-                .Escribir("gstfac.xml", "GSTDESC=\"Flete\" GSTVALOR=\"200\" GSTIVA=\"N\"", "GSTDESC=\"Honorarios\" GSTVALOR=\"1000\" GSTIVA=\"S\"");
-        }
-
-        private LocalReport Abrir()
-        {
-            ventana = new frmPrincipal(Sistema.getInstancia.ObtenerFactura(), "1.0");
-            ventana.Show();
-            return Visor(ventana).LocalReport;
-        }
-
-        private static ReportViewer Visor(frmPrincipal ventana)
-        {
-            return (ReportViewer)typeof(frmPrincipal).GetField("reportViewerFactura", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(ventana);
-        }
-
-        private static string Parametro(LocalReport reporte, string nombre)
-        {
-            return string.Join("|", reporte.GetParameters()[nombre].Values);
-        }
-
         [Fact]
         public void CargarReporteFactura_PasaLaFacturaAlReporte()
         {
