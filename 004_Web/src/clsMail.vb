@@ -158,7 +158,7 @@ Public Class clsMail
                 Smtp.EnableSsl = True
             Case Servidor.Velvanor
                 Smtp.Port = 25
-                Smtp.Host = "203.0.113.10"
+                Smtp.Host = My.Settings.ServidorVelvanor
                 Smtp.EnableSsl = False
         End Select
 
@@ -500,7 +500,7 @@ Public Class clsMail
             Dim PosicionEncabezado As Integer = InStr(FuenteMensaje, Encabezado) - 1
 
             If PosicionEncabezado <> -1 Then
-                Dim PosicionFinLinea As Integer = InStr(Mid(FuenteMensaje, PosicionEncabezado), vbCrLf)
+                Dim PosicionFinLinea As Integer = InStr(Mid(FuenteMensaje, PosicionEncabezado + 1), vbCrLf) + 1
                 Dim RetornoBruto As String = FuenteMensaje.Substring(PosicionEncabezado, PosicionFinLinea)
 
                 Return (Replace(RetornoBruto, vbCrLf, ""))

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using Xunit;
@@ -187,6 +188,24 @@ namespace FacturaElectronica.Tests
             string[] lineas = File.ReadAllLines(Directory.GetFiles(exportaciones.Carpeta, "log_*.txt").Single());
             Assert.Equal(2, lineas.Length);
             Assert.EndsWith(" - segunda", lineas[1]);
+        }
+    
+        /// <summary>
+        /// Against the SMTP server that tests/run.sh starts on port 25, which stores what it
+        /// receives in the Maildir SMTP_MAILDIR.
+        /// </summary>
+        [Fact]
+        public void EnviarMail_LlegaAlServidorSmtp()
+        {
+            string marca = Guid.NewGuid().ToString();
+
+            Sistema.getInstancia.EnviarMail("ventas@ejemplo.com.ar", "clave", "Empresa de Ejemplo", new List<string> { "ana@delsur.com.ar" },
+                new List<string> { "pagos@delsur.com.ar" }, "Factura " + marca, "Adjuntamos la factura", 25, "127.0.0.1", false, null);
+
+            string recibido = Directory.GetFiles(Path.Combine(Environment.GetEnvironmentVariable("SMTP_MAILDIR"), "new"))
+                .Select(File.ReadAllText).Single(m => m.Contains(marca));
+            Assert.Contains("X-MailFrom: ventas@ejemplo.com.ar", recibido);
+            Assert.Contains("X-RcptTo: ana@delsur.com.ar, pagos@delsur.com.ar", recibido);
         }
     }
 }
