@@ -4,9 +4,13 @@
 #   SMTP: Debian's aiosmtpd on 127.0.0.1:25; what it receives lands in the Maildir DIR/smtp.
 #   POP3: Debian's dovecot on 127.0.0.1:11110 with a configuration of its own: user factura,
 #         password clave123, Maildir DIR/pop3/factura/Maildir.
+#   MariaDB: Debian's mariadb-server on 127.0.0.1:3307, data in DIR/mariadb, root without password.
+#   SQL Server: the stand-in stubs/SqlServer (built with the solution) on 127.0.0.1:14330 over that
+#         MariaDB, log-in sa / Clave.123.
 set -euo pipefail
 accion=$1
 dir=$(cd "$2" && pwd)
+raiz=$(cd "$(dirname "$0")/.." && pwd)
 
 esperar() {
     for _ in $(seq 100); do
@@ -53,12 +57,22 @@ service pop3-login {
 CONF
     dovecot -c "$dir/pop3/dovecot.conf"
 
+    mkdir -p "$dir/mariadb"
+    mariadb-install-db --no-defaults --datadir="$dir/mariadb/data" --auth-root-authentication-method=normal --user=root > "$dir/mariadb/install.log" 2>&1
+    mariadbd --no-defaults --datadir="$dir/mariadb/data" --socket="$dir/mariadb/socket" --pid-file="$dir/mariadb/pid" --user=root \
+        --port=3307 --bind-address=127.0.0.1 --character-set-server=utf8mb4 --collation-server=utf8mb4_general_ci > "$dir/mariadb/log" 2>&1 &
+    esperar 3307
+    dotnet "$raiz/stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll" 14330 sa Clave.123 "Server=127.0.0.1;Port=3307;User ID=root" > "$dir/sqlserver.log" 2>&1 &
+    echo $! > "$dir/sqlserver.pid"
+
     esperar 25
     esperar 11110
-    echo "export SMTP_MAILDIR=$dir/smtp POP3_PUERTO=11110 POP3_MAILDIR=$dir/pop3/factura/Maildir" > "$dir/env"
+    esperar 14330
+    echo "export SMTP_MAILDIR=$dir/smtp POP3_PUERTO=11110 POP3_MAILDIR=$dir/pop3/factura/Maildir SQL_SERVIDOR=127.0.0.1,14330 SQL_USUARIO=sa SQL_CLAVE=Clave.123" > "$dir/env"
     ;;
 stop)
-    kill "$(cat "$dir/smtp.pid")" 2>/dev/null || true
+    kill "$(cat "$dir/smtp.pid")" "$(cat "$dir/sqlserver.pid")" 2>/dev/null || true
     dovecot -c "$dir/pop3/dovecot.conf" stop 2>/dev/null || true
+    kill "$(cat "$dir/mariadb/pid")" 2>/dev/null || true
     ;;
 esac
