@@ -8,6 +8,7 @@ using System.IO;
 using System.Linq;
 using System.Net.Sockets;
 using System.Text;
+using System.Text.RegularExpressions;
 using MySqlConnector;
 
 namespace SqlServer
@@ -252,7 +253,7 @@ namespace SqlServer
             {
                 try
                 {
-                    System.Text.RegularExpressions.Match m;
+                    Match m;
                     if ((m = Traduccion.Backup.Match(sql)).Success)
                         Herramienta("mariadb-dump", new[] { "--routines", "--result-file=" + Ruta(m), Traduccion.Nombre(m.Groups["base"].Value) }, null);
                     else if ((m = Traduccion.Restore.Match(sql)).Success)
@@ -275,7 +276,7 @@ namespace SqlServer
             });
         }
 
-        private static string Ruta(System.Text.RegularExpressions.Match m)
+        private static string Ruta(Match m)
         {
             return m.Groups["ruta"].Value.Replace("''", "'");
         }
@@ -307,7 +308,7 @@ namespace SqlServer
         /// </summary>
         private string EliminarClavePrimaria(string sql)
         {
-            System.Text.RegularExpressions.Match m = Traduccion.EliminarRestriccion.Match(sql);
+            Match m = Traduccion.EliminarRestriccion.Match(sql);
             if (!m.Success || !string.Equals(Traduccion.Nombre(m.Groups["nombre"].Value), "PRIMARY", StringComparison.OrdinalIgnoreCase))
                 return null;
             string tabla = Traduccion.Nombre(m.Groups["tabla"].Value);

@@ -10,7 +10,7 @@ namespace SqlServer
     sealed class TipoTds
     {
         public const byte IntN = 0x26, BitN = 0x68, FltN = 0x6D, DecimalN = 0x6A, NumericN = 0x6C, MoneyN = 0x6E, DateTimeN = 0x6F,
-            DateN = 0x28, DateTime2N = 0x2A, Guid = 0x24, BigVarBinary = 0xA5, BigBinary = 0xAD, BigVarChar = 0xA7, BigChar = 0xAF,
+            DateN = 0x28, DateTime2N = 0x2A, GuidN = 0x24, BigVarBinary = 0xA5, BigBinary = 0xAD, BigVarChar = 0xA7, BigChar = 0xAF,
             NVarChar = 0xE7, NChar = 0xEF;
 
         // SQL_Latin1_General_CP1_CI_AS
@@ -55,7 +55,7 @@ namespace SqlServer
             TipoTds t = new TipoTds { Id = r.ReadByte() };
             switch (t.Id)
             {
-                case IntN: case BitN: case FltN: case MoneyN: case DateTimeN: case Guid:
+                case IntN: case BitN: case FltN: case MoneyN: case DateTimeN: case GuidN:
                     t.Largo = r.ReadByte();
                     break;
                 case DecimalN: case NumericN:
