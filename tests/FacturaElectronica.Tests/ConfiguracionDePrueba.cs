@@ -37,6 +37,11 @@ namespace FacturaElectronica.Tests
             original = File.ReadAllText(archivo);
         }
 
+        public string Texto
+        {
+            get { return File.ReadAllText(archivo); }
+        }
+
         public string Valor(string clave)
         {
             return ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings[clave].Value;

@@ -1,5 +1,4 @@
 using System;
-using System.Configuration;
 using System.IO;
 using System.Windows.Forms;
 using FacturaElectronicaGenerico;
@@ -10,18 +9,21 @@ namespace FacturaElectronica.Tests
 {
     public class PantallasTests : ConVentanaPrincipal
     {
-        private readonly string archivo = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile;
-
         public PantallasTests()
         {
             Escribir("CAE=\"74123456789012\"");
         }
 
-        private T Pantalla<T>() where T : Form
+        private Form Pantalla(Type tipo)
         {
-            T pantalla = (T)Activator.CreateInstance(typeof(T), ventana);
+            Form pantalla = (Form)Activator.CreateInstance(tipo, ventana);
             pantalla.Show();
             return pantalla;
+        }
+
+        private T Pantalla<T>() where T : Form
+        {
+            return (T)Pantalla(typeof(T));
         }
 
         private LocalReport AbrirYCambiarCliente()
@@ -133,8 +135,7 @@ namespace FacturaElectronica.Tests
             Configuracion.Instancia.GuardarConfiguracion("MostrarPuntosValores", "x");
             Configuracion.Instancia.GuardarConfiguracion("Margenes", "x");
             Abrir();
-            Form pantalla = (Form)Activator.CreateInstance(tipo, ventana);
-            pantalla.Show();
+            Form pantalla = Pantalla(tipo);
 
             Assert.True(Control<CheckBox>(pantalla, "ckbOrdernarGastosSegunOrdenDeCarga").Checked);
             Assert.False(Control<CheckBox>(pantalla, "chkPuntosValores").Checked);
@@ -186,16 +187,15 @@ namespace FacturaElectronica.Tests
         public void Escape_CierraSinEscribir(Type tipo, string casilla)
         {
             Abrir();
-            string antes = File.ReadAllText(archivo);
-            Form pantalla = (Form)Activator.CreateInstance(tipo, ventana);
-            pantalla.Show();
+            string antes = configuracion.Texto;
+            Form pantalla = Pantalla(tipo);
 
             CheckBox marca = Control<CheckBox>(pantalla, casilla);
             marca.Checked = !marca.Checked;
             Tecla(pantalla, Keys.Escape);
 
             Assert.True(pantalla.IsDisposed);
-            Assert.Equal(antes, File.ReadAllText(archivo));
+            Assert.Equal(antes, configuracion.Texto);
         }
 
         [Fact]
