@@ -175,7 +175,7 @@ namespace Microsoft.Reporting.WinForms
                     return hoja;
                 }
                 XElement cuerpo = Elementos(Definicion, "Body").First();
-                foreach (XElement item in Hijo(cuerpo, "ReportItems").Elements())
+                foreach (XElement item in Hijo(cuerpo, "ReportItems").Elements().Where(i => !Oculto(i)))
                 {
                     RectangleF lugar = new RectangleF(izquierda + Medida(item, "Left"), arriba + Medida(item, "Top"), Medida(item, "Width"), Medida(item, "Height"));
                     if (item.Name.LocalName == "Textbox")
@@ -189,6 +189,25 @@ namespace Microsoft.Reporting.WinForms
                 }
             }
             return hoja;
+        }
+
+        /// <summary>
+        /// Visibility/Hidden: true, or =Parameters!Name.Value = "text" (or &lt;&gt;) that holds.
+        /// </summary>
+        private bool Oculto(XElement item)
+        {
+            XElement oculto = Hijo(Hijo(item, "Visibility"), "Hidden");
+            if (oculto == null)
+            {
+                return false;
+            }
+            Match condicion = Regex.Match(oculto.Value.Trim(), @"^=Parameters!(\w+)\.Value\s*(=|<>)\s*""([^""]*)""$");
+            if (!condicion.Success)
+            {
+                return oculto.Value.Trim().Equals("true", StringComparison.OrdinalIgnoreCase);
+            }
+            bool igual = string.Join(", ", Valores(condicion.Groups[1].Value)) == condicion.Groups[3].Value;
+            return condicion.Groups[2].Value == "=" ? igual : !igual;
         }
 
         private void DibujarTexto(Graphics g, XElement caja, RectangleF lugar)
