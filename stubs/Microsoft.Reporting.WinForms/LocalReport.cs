@@ -130,7 +130,15 @@ namespace Microsoft.Reporting.WinForms
                 return "";
             }
             Match parametro = Regex.Match(valor.Value, @"^=Parameters!(\w+)\.Value$");
-            return parametro.Success ? string.Join(", ", Valores(parametro.Groups[1].Value)) : valor.Value;
+            return parametro.Success ? Texto(parametro.Groups[1].Value) : valor.Value;
+        }
+
+        /// <summary>
+        /// A parameter's values as the report shows them, joined by ", ".
+        /// </summary>
+        private string Texto(string nombre)
+        {
+            return string.Join(", ", Valores(nombre));
         }
 
         /// <summary>
@@ -201,12 +209,13 @@ namespace Microsoft.Reporting.WinForms
             {
                 return false;
             }
-            Match condicion = Regex.Match(oculto.Value.Trim(), @"^=Parameters!(\w+)\.Value\s*(=|<>)\s*""([^""]*)""$");
+            string expresion = oculto.Value.Trim();
+            Match condicion = Regex.Match(expresion, @"^=Parameters!(\w+)\.Value\s*(=|<>)\s*""([^""]*)""$");
             if (!condicion.Success)
             {
-                return oculto.Value.Trim().Equals("true", StringComparison.OrdinalIgnoreCase);
+                return expresion.Equals("true", StringComparison.OrdinalIgnoreCase);
             }
-            bool igual = string.Join(", ", Valores(condicion.Groups[1].Value)) == condicion.Groups[3].Value;
+            bool igual = Texto(condicion.Groups[1].Value) == condicion.Groups[3].Value;
             return condicion.Groups[2].Value == "=" ? igual : !igual;
         }
 
