@@ -85,13 +85,16 @@ Public Class clsAccess
 
     Public Sub EjecutarQuery(ByVal Query As String)
         AbrirConexion()
-        DataAdapter = New OleDbDataAdapter(Query, Connection)
-        ' Each call discards the previous results, so callers must read DataSet before the next
-        ' query.
-        DataSet = New DataSet
-        DataAdapter.Fill(DataSet)
-        SacarNulosDataSet(DataSet)
-        CerrarConexion()
+        Try
+            DataAdapter = New OleDbDataAdapter(Query, Connection)
+            ' Each call discards the previous results, so callers must read DataSet before the next
+            ' query.
+            DataSet = New DataSet
+            DataAdapter.Fill(DataSet)
+            SacarNulosDataSet(DataSet)
+        Finally
+            CerrarConexion()
+        End Try
     End Sub
 
     ''' <summary>

@@ -140,19 +140,25 @@ Public Class clsSQL
 
     Public Sub EjecutarQuery(ByVal Query As String)
         AbrirConexion()
-        DataAdapter = New SqlDataAdapter(Query, Connection)
-        DataSet = New DataSet
-        DataAdapter.Fill(DataSet)
-        CerrarConexion()
+        Try
+            DataAdapter = New SqlDataAdapter(Query, Connection)
+            DataSet = New DataSet
+            DataAdapter.Fill(DataSet)
+        Finally
+            CerrarConexion()
+        End Try
     End Sub
 
     Public Sub EjecutarQuerySinTimeout(ByVal Query As String)
         AbrirConexion()
-        DataAdapter = New SqlDataAdapter(Query, Connection)
-        DataSet = New DataSet
-        DataAdapter.SelectCommand.CommandTimeout = 0
-        DataAdapter.Fill(DataSet)
-        CerrarConexion()
+        Try
+            DataAdapter = New SqlDataAdapter(Query, Connection)
+            DataSet = New DataSet
+            DataAdapter.SelectCommand.CommandTimeout = 0
+            DataAdapter.Fill(DataSet)
+        Finally
+            CerrarConexion()
+        End Try
     End Sub
 
     Public Sub InicializarParametros()
@@ -202,48 +208,55 @@ Public Class clsSQL
 
     Public Sub LlamarStoredProcedure(ByVal NombreStoredProcedure As String)
         AbrirConexion()
-        Command = New SqlCommand(NombreStoredProcedure, Connection)
-        Command.CommandType = CommandType.StoredProcedure
+        Try
+            Command = New SqlCommand(NombreStoredProcedure, Connection)
+            Command.CommandType = CommandType.StoredProcedure
 
-        If Parametros Is Nothing Then Parametros = New Collection
-        For Each P As clsParametro In Parametros
-            Command.Parameters.AddWithValue(P.Nombre, P.Valor)
+            If Parametros Is Nothing Then Parametros = New Collection
+            For Each P As clsParametro In Parametros
+                Command.Parameters.AddWithValue(P.Nombre, P.Valor)
+                If P.Tipo.HasValue Then Command.Parameters(P.Nombre).SqlDbType = P.Tipo.Value
 
-            Command.Parameters(P.Nombre).Direction = P.Direccion
-        Next
+                Command.Parameters(P.Nombre).Direction = P.Direccion
+            Next
 
-        DataAdapter = New SqlDataAdapter(Command)
+            DataAdapter = New SqlDataAdapter(Command)
 
-        DataSet = New DataSet
-        DataAdapter.Fill(DataSet)
-        SacarNulosDataSet(DataSet)
-        CerrarConexion()
+            DataSet = New DataSet
+            DataAdapter.Fill(DataSet)
+            SacarNulosDataSet(DataSet)
+        Finally
+            CerrarConexion()
+        End Try
     End Sub
 
     Public Sub LlamarStoredProcedure(ByVal NombreStoredProcedure As String, ByVal NombresParametros As Collection, ByVal ValoresParametros As Collection, ByVal TiposParametros As Collection)
         AbrirConexion()
 
-        Command = New SqlCommand(NombreStoredProcedure, Connection)
-        Command.CommandType = CommandType.StoredProcedure
+        Try
+            Command = New SqlCommand(NombreStoredProcedure, Connection)
+            Command.CommandType = CommandType.StoredProcedure
 
-        For I = 1 To NombresParametros.Count
-            Command.Parameters.Add(NombresParametros.Item(I), SqlDbType.NVarChar).Value = IIf(String.IsNullOrEmpty(ValoresParametros(I)), DBNull.Value, ValoresParametros(I))
+            For I = 1 To NombresParametros.Count
+                Command.Parameters.Add(NombresParametros.Item(I), SqlDbType.NVarChar, -1).Value = IIf(String.IsNullOrEmpty(ValoresParametros(I)), DBNull.Value, ValoresParametros(I))
 
-            If TiposParametros(I) = "IN" Then
-                Command.Parameters.Item(NombresParametros.Item(I)).Direction = ParameterDirection.Input
-            ElseIf TiposParametros(I) = "OUT" Then
-                Command.Parameters.Item(NombresParametros.Item(I)).Direction = ParameterDirection.Output
-            Else
-                Command.Parameters.Item(NombresParametros.Item(I)).Direction = ParameterDirection.Input
-            End If
-        Next
+                If TiposParametros(I) = "IN" Then
+                    Command.Parameters.Item(NombresParametros.Item(I)).Direction = ParameterDirection.Input
+                ElseIf TiposParametros(I) = "OUT" Then
+                    Command.Parameters.Item(NombresParametros.Item(I)).Direction = ParameterDirection.Output
+                Else
+                    Command.Parameters.Item(NombresParametros.Item(I)).Direction = ParameterDirection.Input
+                End If
+            Next
 
-        DataAdapter = New SqlDataAdapter(Command)
+            DataAdapter = New SqlDataAdapter(Command)
 
-        DataSet = New DataSet
-        DataAdapter.Fill(DataSet)
-        SacarNulosDataSet(DataSet)
-        CerrarConexion()
+            DataSet = New DataSet
+            DataAdapter.Fill(DataSet)
+            SacarNulosDataSet(DataSet)
+        Finally
+            CerrarConexion()
+        End Try
     End Sub
 
     Public Function ObtenerValorParametroOutInteger(ByVal NombreParametro As String)
@@ -530,7 +543,7 @@ Public Class clsSQL
                         If CondicionWhereNoIgualAlPrimerRegistro <> "" Then
                             CondicionWhereNoIgualAlPrimerRegistro &= " and "
                         End If
-                        If Tipo.TipoDato = "int" And Tipo.TipoDato = "decimal" Then
+                        If Tipo.TipoDato = "int" Or Tipo.TipoDato = "decimal" Then
                             CondicionWhereNoIgualAlPrimerRegistro += Columna.ColumnName & " = " & FilaDuplicada(Columna.ColumnName)
                         Else
                             CondicionWhereNoIgualAlPrimerRegistro += Columna.ColumnName & " = '" & Replace(FilaDuplicada(Columna.ColumnName) & "", "'", "''") & "'"
@@ -647,15 +660,15 @@ Public Class clsSQL
             End Set
         End Property
 
-        Private c_Tipo As SqlDbType
+        Private c_Tipo As SqlDbType?
         ''' <summary>
         ''' Tipo de dato del parametro
         ''' </summary>
-        Public Property Tipo() As SqlDbType
+        Public Property Tipo() As SqlDbType?
             Get
                 Return c_Tipo
             End Get
-            Set(value As SqlDbType)
+            Set(value As SqlDbType?)
                 c_Tipo = value
             End Set
         End Property

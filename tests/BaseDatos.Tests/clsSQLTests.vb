@@ -50,6 +50,9 @@ Public Class clsSQLTests
             Assert.True(IsDBNull(.Rows(1)("Nombre")))
         End With
         Assert.Throws(Of SqlException)(Sub() Sql.EjecutarQuery("SELECT * FROM NoExiste"))
+        Assert.Throws(Of SqlException)(Sub() Sql.EjecutarQuerySinTimeout("SELECT * FROM NoExiste"))
+        Sql.EjecutarQuery("SELECT ID FROM Clientes")
+        Assert.Equal(2, Sql.DataSet.Tables(0).Rows.Count)
     End Sub
 
     <Fact>
@@ -60,7 +63,7 @@ Public Class clsSQLTests
                           "SELECT MAX(ID), MAX(Nombre) INTO pUltimo, pNombre FROM Clientes WHERE ID >= pDesde; END")
         Sql.AgregarParametro("@pDesde", 99, SqlDbType.Int, ParameterDirection.Input)
         Sql.AgregarParametro("@pSobrante", 1, ParameterDirection.Input)
-        Sql.AgregarParametro("@pUltimo", 0, ParameterDirection.Output)
+        Sql.AgregarParametro("@pUltimo", Nothing, SqlDbType.Int, ParameterDirection.Output)
         ' SqlClient sizes a string parameter from the value it sends, and sends none for Output.
         Sql.AgregarParametro("@pNombre", New String(" "c, 100), ParameterDirection.InputOutput)
         Sql.EliminarParametro("@pSobrante")
@@ -76,6 +79,7 @@ Public Class clsSQLTests
         Assert.Equal(2, Sql.ObtenerValorParametroOutInteger("@pUltimo"))
         Assert.Equal("Ana Núñez", Sql.ObtenerValorParametroOutString("@pNombre"))
 
+        Assert.Throws(Of SqlException)(Sub() Sql.LlamarStoredProcedure("NoExiste"))
         Sql.ModificarParametro("@pDesde", 99, SqlDbType.Int, ParameterDirection.Input)
         Sql.LlamarStoredProcedure("BuscarClientes")
 
@@ -86,8 +90,8 @@ Public Class clsSQLTests
 
     <Fact>
     Public Sub LlamarStoredProcedure_PorListasPasaVacioComoNuloYLeeLaSalida()
-        Sql.EjecutarQuery("CREATE PROCEDURE Saludar(IN pNombre VARCHAR(50), IN pApellido VARCHAR(50), OUT pConApellido CHAR(1)) BEGIN " &
-                          "SET pConApellido = IF(pApellido IS NULL, 'N', 'S'); SELECT CONCAT('Hola ', pNombre, IFNULL(CONCAT(' ', pApellido), '')) AS Saludo; END")
+        Sql.EjecutarQuery("CREATE PROCEDURE Saludar(IN pNombre VARCHAR(50), IN pApellido VARCHAR(50), OUT pConApellido VARCHAR(2)) BEGIN " &
+                          "SET pConApellido = IF(pApellido IS NULL, 'No', 'Si'); SELECT CONCAT('Hola ', pNombre, IFNULL(CONCAT(' ', pApellido), '')) AS Saludo; END")
         Dim Nombres As New Collection, Valores As New Collection, Tipos As New Collection
         For Each Parametro As String() In {New String() {"@pNombre", "Ana", "IN"}, New String() {"@pApellido", "", "IN"}, New String() {"@pConApellido", "-", "OUT"}}
             Nombres.Add(Parametro(0))
@@ -95,10 +99,11 @@ Public Class clsSQLTests
             Tipos.Add(Parametro(2))
         Next
 
+        Assert.Throws(Of SqlException)(Sub() Sql.LlamarStoredProcedure("NoExiste", Nombres, Valores, Tipos))
         Sql.LlamarStoredProcedure("Saludar", Nombres, Valores, Tipos)
 
         Assert.Equal("Hola Ana", Sql.DataSet.Tables(0).Rows(0)("Saludo"))
-        Assert.Equal("N", Sql.ObtenerValorParametroOutString("@pConApellido"))
+        Assert.Equal("No", Sql.ObtenerValorParametroOutString("@pConApellido"))
     End Sub
 
     <Fact>
@@ -152,8 +157,7 @@ Public Class clsSQLTests
         Assert.Equal({"1a", "1b", "2a", "0c"}, Sql.DataSet.Tables(0).Rows.Cast(Of DataRow).Select(Function(F) F("Factura") & F("Linea")))
         Assert.Equal(1, Sql.DataSet.Tables(0).Rows(0)("ID"))
         Assert.True(Sql.TieneClavePrimaria("Items"))
-        ' A failed query leaves clsSQL's connection open, so the refusal is tried on another one.
-        Assert.Throws(Of SqlException)(Sub() Call New clsSQL(Servidor, Base, Usuario, Clave).EjecutarQuery("INSERT INTO Items(Factura, Linea) VALUES (1, 'a')"))
+        Assert.Throws(Of SqlException)(Sub() Sql.EjecutarQuery("INSERT INTO Items(Factura, Linea) VALUES (1, 'a')"))
 
         Sql.EliminarClavePrimaria("Items", True)
 
