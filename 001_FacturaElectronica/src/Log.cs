@@ -39,8 +39,14 @@ namespace FacturaElectronica
 			});
 			// True appends, so each call adds one line to that day's file.
 			StreamWriter streamWriter = new StreamWriter(Log.Path + "/" + nameFile, true);
-			streamWriter.Write(text);
-			streamWriter.Close();
+			try
+			{
+				streamWriter.Write(text);
+			}
+			finally
+			{
+				streamWriter.Close();
+			}
 		}
 		public static string Path = AppDomain.CurrentDomain.BaseDirectory + "\\Log";
 	}

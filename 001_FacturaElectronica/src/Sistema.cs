@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Globalization;
 using System.Xml;
 using System.IO;
 using Web;
@@ -600,9 +601,9 @@ namespace FacturaElectronica
                             }
                             if (GRVMONTO != null)
                             {
-                                // Removes "E-" from the text as well as converting the dot to a
-                                // comma before parsing.
-                                Gravamen.Valor = Decimal.Parse(GRVMONTO.Value.Replace(".", ",").Replace("E-", ""));
+                                // Converts the dot to a comma before parsing, and reads an
+                                // exponent such as "1.5E-2".
+                                Gravamen.Valor = Decimal.Parse(GRVMONTO.Value.Replace(".", ","), NumberStyles.Number | NumberStyles.AllowExponent);
                             }
 
                             Factura.Gravamenes.Add(Gravamen);
@@ -779,7 +780,7 @@ namespace FacturaElectronica
                             }
                             // "S" keeps the net expense in GastosGravados and stores a copy in
                             // GastosGravadosConIVA. The copy includes VAT unless the client is
-                            // exempt or the voucher letter is "B".
+                            // exempt or the voucher is of the B letter (B, NDB or NCB).
                             if (Iva == "S")
                             {
                                 Factura.GastosGravados.Add(Gasto);
@@ -787,7 +788,7 @@ namespace FacturaElectronica
                                 GastoII.Concepto = Gasto.Concepto;
                                 GastoII.ValorConcepto = Gasto.ValorConcepto;
                                 
-                                if (Factura.CondicionIVA.Trim().ToUpper() != "EXENTO" && Factura.TipoFactura.Letra!="B")
+                                if (Factura.CondicionIVA.Trim().ToUpper() != "EXENTO" && !Factura.TipoFactura.Letra.EndsWith("B"))
                                 {
                                     var Iva21 = new decimal(21);
                                     var ValIva21 = Gasto.ValorConcepto;
@@ -1136,8 +1137,8 @@ namespace FacturaElectronica
                             Tipo.NuestroVuestroFavor = "VUESTRO";
                             break;
                         }
-                    // The M family gets 051 in both branches and does not set NuestroVuestroFavor,
-                    // so it keeps the default "NUESTRO".
+                    // The M family gets the same codes in both branches: 051 for the invoice, 052
+                    // for the debit note and 053 for the credit note.
                     case "M":
                         {
                             Tipo.Letra = "M";
@@ -1149,14 +1150,15 @@ namespace FacturaElectronica
                         {
                             Tipo.Letra = "NCM";
                             Tipo.Nombre = "Nota de Credito";
-                            Tipo.Codigo = "051";
+                            Tipo.Codigo = "053";
+                            Tipo.NuestroVuestroFavor = "VUESTRO";
                             break;
                         }
                     case "NDM":
                         {
                             Tipo.Letra = "NDM";
                             Tipo.Nombre = "Nota de Debito";
-                            Tipo.Codigo = "051";
+                            Tipo.Codigo = "052";
                             break;
                         }
                 }
@@ -1243,14 +1245,15 @@ namespace FacturaElectronica
                         {
                             Tipo.Letra = "NCM";
                             Tipo.Nombre = "Nota de Credito";
-                            Tipo.Codigo = "051";
+                            Tipo.Codigo = "053";
+                            Tipo.NuestroVuestroFavor = "VUESTRO";
                             break;
                         }
                     case "NDM":
                         {
                             Tipo.Letra = "NDM";
                             Tipo.Nombre = "Nota de Debito";
-                            Tipo.Codigo = "051";
+                            Tipo.Codigo = "052";
                             break;
                         }
                 }

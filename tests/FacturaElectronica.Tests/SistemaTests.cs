@@ -28,7 +28,7 @@ namespace FacturaElectronica.Tests
             exportaciones
                 .Escribir("impresion_factura.xml", Impresion("Responsable Inscripto", "A"))
                 .Escribir("datfac.xml", "CPTONRO=\"1\" CPTODESC=\"Orden de compra\" CPTOVALOR=\"OC-4471\"")
-                .Escribir("grvfac.xml", "GRVDESC=\"Percepción IIBB\" GRVVALOR=\"50.00\"", "grvdesc=\"ignorado\" GRVVALOR=\"1.5\"")
+                .Escribir("grvfac.xml", "GRVDESC=\"Percepción IIBB\" GRVVALOR=\"50.00\"", "grvdesc=\"ignorado\" GRVVALOR=\"1.5\"", "GRVVALOR=\"1.5E-2\"")
                 .Escribir("gstfac.xml", "ID=\"1\" GSTNRO=\"1,001\" GSTDESC=\"Flete\" GSTVALOR=\"200.5\" GSTIVA=\"N\"",
                     "ID=\"2\" GSTNRO=\"2\" GSTDESC=\"Honorarios\" GSTVALOR=\"100.4567\" GSTIVA=\"S\"",
                     "ID=\"3\" GSTNRO=\"3\" GSTDESC=\"Sellado\" GSTVALOR=\"40\" GSTIVA=\"E\"")
@@ -49,7 +49,7 @@ namespace FacturaElectronica.Tests
             Assert.Equal(3, factura.TipoFactura.tipoDocRec);
 
             Assert.Equal("OC-4471", factura.DatosFactura.Single().Valor);
-            Assert.Equal(new[] { 50.00m, 1.5m }, factura.Gravamenes.Select(g => g.Valor));
+            Assert.Equal(new[] { 50.00m, 1.5m, 0.015m }, factura.Gravamenes.Select(g => g.Valor));
             Assert.Null(factura.Gravamenes[1].Descripcion);
 
             Assert.Equal(1001, factura.GastosNoGravados.Single().Nro);
@@ -72,6 +72,7 @@ namespace FacturaElectronica.Tests
         [InlineData("Responsable Inscripto", "A", 121)]
         [InlineData(" exento ", "A", 100)]
         [InlineData("Responsable Inscripto", "B", 100)]
+        [InlineData("Responsable Inscripto", "NCB", 100)]
         public void ObtenerFactura_GastoGravadoSumaIVASoloParaClienteNoExentoYLetraDistintaDeB(string condicionIVA, string letra, int conIVA)
         {
             exportaciones
@@ -154,7 +155,8 @@ namespace FacturaElectronica.Tests
         [InlineData("S", "NDB", "207", "Nota de Debito", "NUESTRO")]
         [InlineData("S", "NCA", "203", "Nota de Credito", "VUESTRO")]
         [InlineData("S", "NCC", "013", "Nota de Credito", "VUESTRO")]
-        [InlineData("S", "NCM", "051", "Nota de Credito", "NUESTRO")]
+        [InlineData("S", "NCM", "053", "Nota de Credito", "VUESTRO")]
+        [InlineData("N", "NDM", "052", "Nota de Debito", "NUESTRO")]
         [InlineData("N", "B", "06", "Factura", "NUESTRO")]
         [InlineData("N", "NDA", "02", "Nota de Debito", "NUESTRO")]
         [InlineData("N", "NCB", "08", "Nota de Credito", "VUESTRO")]
