@@ -58,6 +58,31 @@ namespace FacturaElectronica.Tests
             Assert.Equal("$1000,00", valores[Array.FindIndex(detalle, l => l.Trim() == "Gastos Gravados con IVA")]);
         }
 
+        /// <summary>
+        /// Without data lines, the first charge or taxed expense is written after what stands before
+        /// it: the description placed before the charges (2), or the non-taxed subtotal.
+        /// </summary>
+        [Theory]
+        [InlineData("2", true)]
+        [InlineData("0", false)]
+        public void CargarReporteFactura_SinLineasDeDatosElPrimerImporteNoBorraLoAnterior(string ubicacion, bool conCargos)
+        {
+            Escribir("CAE=\"74123456789012\"").Escribir("datfac.xml");
+            if (!conCargos)
+            {
+                exportaciones.Escribir("grvfac.xml").Escribir("gstfac.xml", "GSTDESC=\"Honorarios\" GSTVALOR=\"1000\" GSTIVA=\"S\"");
+            }
+            Configuracion.Instancia.GuardarConfiguracion("UbicacionDescripcion", ubicacion);
+
+            LocalReport reporte = Abrir();
+
+            string[] detalle = Parametro(reporte, "Detalle").Split('\n');
+            string[] valores = Parametro(reporte, "DetalleValores").Split('\n');
+            Assert.Equal(ubicacion == "2", detalle.Contains("Servicios de noviembre"));
+            Assert.Equal("$200,00", valores[Array.FindIndex(detalle, l => l.Trim() == "Gastos no Gravados con IVA")]);
+            Assert.Equal("$1000,00", valores[Array.IndexOf(detalle, "Honorarios")]);
+        }
+
         [Fact]
         public void CargarReporteFactura_SinCAENiSaldoMuestraPendienteYVuestro()
         {

@@ -35,6 +35,7 @@ namespace FacturaElectronicaGenerico
                     // "abcBase".
                     if (resultado != null)
                         FacturaElectronica.Sistema.getInstancia.ConnectionString = resultado.ToString() + NombreBase;
+                    key.Close();
                 }
                 // These must run before any form is created.
                 Application.EnableVisualStyles();

@@ -217,6 +217,8 @@ namespace FacturaElectronicaGenerico
                     Detalle = Detalle + System.Environment.NewLine + System.Environment.NewLine + _Factura.Descripcion ;
 
                     DetalleValores = DetalleValores + System.Environment.NewLine + System.Environment.NewLine ;
+
+                    primero = false ;
                 }
 
                 // Adds a blank separator line, but only once some line exists.
@@ -287,6 +289,8 @@ namespace FacturaElectronicaGenerico
                 {
                     DetalleValores = DetalleValores + System.Environment.NewLine + "$" + string.Format("{0:0.00}", ( _Factura.TotalNoGravado ) );
                 }
+
+                primero = false ;
 
                 if ( primero == false )
                 {
@@ -392,6 +396,8 @@ namespace FacturaElectronicaGenerico
                 string rutaCompleta = rutaCodigoBarra + Numero + ".jpg";
 
                 img.Save(  rutaCompleta ); // Creo el barcode a partir de los datos tenidos. 
+
+                img.Dispose();
                
                 // The report reads external images by URI, hence the "File:" prefix, as with the
                 // logo.
