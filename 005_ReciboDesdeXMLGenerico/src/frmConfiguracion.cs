@@ -175,8 +175,10 @@ namespace ReciboDesdeXMLGenerico
 
         private void pictBuscarLogo_Click(object sender, EventArgs e)
         {
-            openFileDialog1.ShowDialog();
-            txtRutaLogo.Text = openFileDialog1.FileName;
+            if (openFileDialog1.ShowDialog() == DialogResult.OK)
+            {
+                txtRutaLogo.Text = openFileDialog1.FileName;
+            }
         }
 
         protected override void Dispose(bool disposing)

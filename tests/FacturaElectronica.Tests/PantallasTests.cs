@@ -210,6 +210,7 @@ namespace FacturaElectronica.Tests
             Assert.Equal("Empresa de Ejemplo S.A.", Control<TextBox>(dialogo, "txtRazonSocial").Text);
             Assert.True(Control<CheckBox>(dialogo, "chkSoloMostrarLogo").Checked);
             Control<TextBox>(dialogo, "txtCUIT").Text = "30-98765432-1";
+            EnDialogo<Form>(() => Clic(Control<PictureBox>(dialogo, "pictBuscarLogo")), buscar => buscar.Close());
             Control<Button>(dialogo, "btnGuardar").PerformClick();
 
             Assert.Equal("30-98765432-1", Parametro(visor.LocalReport, "CUIT"));
