@@ -159,7 +159,7 @@ Public Class clsMail
             Case Servidor.Velvanor
                 Smtp.Port = 25
                 Smtp.Host = My.Settings.ServidorVelvanor
-                Smtp.EnableSsl = False
+                Smtp.EnableSsl = True
         End Select
 
         If ArchivosAdjuntos IsNot Nothing Then
@@ -237,7 +237,12 @@ Public Class clsMail
             Next
         End If
 
-        Smtp.Send(Mail)
+        Try
+            Smtp.Send(Mail)
+        Finally
+            Mail.Dispose()
+            Smtp.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -317,6 +322,7 @@ Public Class clsMail
             Next msgNumber
         End If
         ErrorPOP3 = pop3.ErrorServidor
+        pop3.Desconectar()
 
         Return ListMail
     End Function
@@ -426,13 +432,14 @@ Public Class clsMail
 
                 Dim LineaMail As String = inStream.ReadLine
 
-                Do While LineaMail <> "."
+                Do While LineaMail IsNot Nothing AndAlso LineaMail <> "."
                     ContenidoMail = ContenidoMail & LineaMail & vbCrLf
                     LineaMail = inStream.ReadLine
                 Loop
 
                 Return ContenidoMail
             Catch ex As Exception
+                ErrorServidor = ex.Message
                 Return "No se recibio ningun mail. " & ex.Message
             End Try
 
@@ -497,7 +504,7 @@ Public Class clsMail
         End Function
 
         Private Function ParsearHeader(ByVal Encabezado As String) As String
-            Dim PosicionEncabezado As Integer = InStr(FuenteMensaje, Encabezado) - 1
+            Dim PosicionEncabezado As Integer = InStr(vbCrLf & FuenteMensaje, vbCrLf & Encabezado) - 1
 
             If PosicionEncabezado <> -1 Then
                 Dim PosicionFinLinea As Integer = InStr(Mid(FuenteMensaje, PosicionEncabezado + 1), vbCrLf) + 1
@@ -510,9 +517,9 @@ Public Class clsMail
         End Function
 
         Public Function ParsearBody() As String
-            Dim RetornoBruto As String = FuenteMensaje.Substring(FuenteMensaje.IndexOf(vbCrLf & vbCrLf))
+            Dim RetornoBruto As String = FuenteMensaje.Substring(Math.Max(FuenteMensaje.IndexOf(vbCrLf & vbCrLf), 0))
 
-            If InStr(FuenteMensaje, "Content-Transfer-Encoding: base64") Then
+            If InStr(Left(FuenteMensaje, FuenteMensaje.Length - RetornoBruto.Length), "Content-Transfer-Encoding: base64") Then
                 RetornoBruto = DecodeBase64(RetornoBruto)
             End If
 
