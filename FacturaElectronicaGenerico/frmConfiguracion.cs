@@ -8,18 +8,18 @@ namespace FacturaElectronicaGenerico
     public partial class frmConfiguracion : Form
     {
         private ReportViewer Report;
-        private frmPrincipal frmFactura;
+        private frmPrincipal frmPrincipal;
 
         
           /// <summary>
           /// Loads the saved company data and print options into the controls. Every setting is
           /// read from the application's appSettings.
           /// </summary>
-          public frmConfiguracion(ReportViewer Report,frmPrincipal frmFactura)
+          public frmConfiguracion(ReportViewer Report,frmPrincipal frmPrincipal)
           {
               
               this.Report = Report;
-              this.frmFactura = frmFactura;
+              this.frmPrincipal = frmPrincipal;
               InitializeComponent();
               txtRazonSocial.Text = ConfigurationManager.AppSettings["RazonSocial"];
               txtDomicilioComercial.Text = ConfigurationManager.AppSettings["DomicilioComercial"];
@@ -92,7 +92,7 @@ namespace FacturaElectronicaGenerico
               // Without this refresh, ConfigurationManager.AppSettings keeps returning the cached
               // values. The report reload below would then still show the old data.
               ConfigurationManager.RefreshSection(configuracion.AppSettings.SectionInformation.Name);
-              this.frmFactura.CargarReporteFactura();
+              this.frmPrincipal.CargarReporteFactura();
            this.Close();
         }
 

@@ -35,7 +35,7 @@ namespace FacturaElectronicaGenerico
 
         #region "Metodos"
 
-        private void Form1_Load( object sender, EventArgs e )
+        private void frmPrincipal_Load( object sender, EventArgs e )
         {
             // External images must be enabled for the "File:" paths of the logo and barcode to
             // load. This is set before the report is loaded.

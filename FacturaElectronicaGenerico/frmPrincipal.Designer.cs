@@ -61,7 +61,7 @@ namespace FacturaElectronicaGenerico
             this.btnConfiguracion.TabStop = false;
             this.btnConfiguracion.Click += new System.EventHandler( this.btnConfiguracion_Click );
             // 
-            // frmFactura
+            // frmPrincipal
             // 
             this.AutoScaleDimensions = new System.Drawing.SizeF( 6F, 13F );
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
@@ -70,10 +70,10 @@ namespace FacturaElectronicaGenerico
             this.Controls.Add( this.btnConfiguracion );
             this.Controls.Add( this.pictImprimir );
             this.Controls.Add( this.reportViewerFactura );
-            this.Name = "frmFactura";
+            this.Name = "frmPrincipal";
             this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
             this.Text = "Factura";
-            this.Load += new System.EventHandler( this.Form1_Load );
+            this.Load += new System.EventHandler( this.frmPrincipal_Load );
             ( ( System.ComponentModel.ISupportInitialize )( this.pictImprimir ) ).EndInit();
             ( ( System.ComponentModel.ISupportInitialize )( this.btnConfiguracion ) ).EndInit();
             this.ResumeLayout( false );
