@@ -104,7 +104,7 @@ namespace FacturaElectronica
             string GravamenesXML = "grvfac.xml";
             string GastosXML = "gstfac.xml";
             string ImpresionXML = "impresion_factura.xml";
-            string adeliantosXML = "adlint.xml";
+            string AdelantosXML = "adlint.xml";
             string ReciboCabeceraXML = "recibo_cabecera.xml";
             string ReciboDetalleXML = "recibo_detalle.xml";
 
@@ -118,7 +118,7 @@ namespace FacturaElectronica
             Linea = "ObtenerFactura-LeerGastosXML";
             LeerGravamenesXML(GravamenesXML, ref Factura);
             Linea = "ObtenerFactura-LeerGravamenes";
-            LeerAdelantosXML(adeliantosXML, ref Factura);
+            LeerAdelantosXML(AdelantosXML, ref Factura);
             Linea = "ObtenerFactura-LeerAdelantos";
             LeerReciboCabeceraXML(ReciboCabeceraXML, ref Recibo);
             Linea = "ObtenerFactura-ReciboCabecera";
@@ -176,18 +176,18 @@ namespace FacturaElectronica
                     }
                 }
 
-                XmlNode Linea = null;
+                XmlNode Fila = null;
                 if (DataXml != null)
                 {
                     foreach (XmlNode Nodo in DataXml.ChildNodes)
                     {
                         if (Nodo.LocalName == "row")
                         {
-                            Linea = Nodo;
+                            Fila = Nodo;
 
-                            var Rnro = GetNamedItemCaseInsensitive(Linea.Attributes, "CHKNRO");
-                            var Rban = GetNamedItemCaseInsensitive(Linea.Attributes, "CHKBAN");
-                            var Rval = GetNamedItemCaseInsensitive(Linea.Attributes, "CHKVLR");
+                            var Rnro = GetNamedItemCaseInsensitive(Fila.Attributes, "CHKNRO");
+                            var Rban = GetNamedItemCaseInsensitive(Fila.Attributes, "CHKBAN");
+                            var Rval = GetNamedItemCaseInsensitive(Fila.Attributes, "CHKVLR");
 
                             ItemRecibo Item = new ItemRecibo();
                             if (Rnro != null)
@@ -234,47 +234,47 @@ namespace FacturaElectronica
                     }
                 }
 
-                XmlNode Linea = null;
+                XmlNode Fila = null;
                 if (DataXml != null)
                 {
                     foreach (XmlNode Nodo in DataXml.ChildNodes)
                     {
                         if (Nodo.LocalName == "row")
                         {
-                            Linea = Nodo;
+                            Fila = Nodo;
                         }
                     }
                 }
 
-                // Linea is null when the file has no row, so a client file needs at least one row.
-                XmlNode Cuit = GetNamedItemCaseInsensitive(Linea.Attributes, "Cuit");
-                XmlNode Nombre = GetNamedItemCaseInsensitive(Linea.Attributes, "nombre");
+                // Fila is null when the file has no row, so a client file needs at least one row.
+                XmlNode Cuit = GetNamedItemCaseInsensitive(Fila.Attributes, "Cuit");
+                XmlNode Nombre = GetNamedItemCaseInsensitive(Fila.Attributes, "nombre");
                 // Lookups ignore case, so "nombre" and "Nombre" match the same attribute. The
                 // second assignment below writes the same value again.
-                XmlNode NombreCliente = GetNamedItemCaseInsensitive(Linea.Attributes, "Nombre");
-                XmlNode Domicilio = GetNamedItemCaseInsensitive(Linea.Attributes, "domicilio");
-                XmlNode DomicilioCliente = GetNamedItemCaseInsensitive(Linea.Attributes, "Domicilio");
-                XmlNode Localidad = GetNamedItemCaseInsensitive(Linea.Attributes, "localidad");
-                XmlNode email = GetNamedItemCaseInsensitive(Linea.Attributes, "email");
-                XmlNode telefono = GetNamedItemCaseInsensitive(Linea.Attributes, "Telefonos");
-                XmlNode FInitActiv = GetNamedItemCaseInsensitive(Linea.Attributes, "FInitActiv");
-                XmlNode cvdi = GetNamedItemCaseInsensitive(Linea.Attributes, "cvdi");
-                XmlNode condivafact = GetNamedItemCaseInsensitive(Linea.Attributes, "condivafact");
-                XmlNode eximgan = GetNamedItemCaseInsensitive(Linea.Attributes, "eximgan");
-                XmlNode eximganvalor = GetNamedItemCaseInsensitive(Linea.Attributes, "eximganvalor");
-                XmlNode ivaareduccion = GetNamedItemCaseInsensitive(Linea.Attributes, "ivaareduccion");
-                XmlNode ivaareduccionvalor = GetNamedItemCaseInsensitive(Linea.Attributes, "ivaareduccionvalor");
-                XmlNode Contacto = GetNamedItemCaseInsensitive(Linea.Attributes, "Contacto");
-                XmlNode eximganvalortemp = GetNamedItemCaseInsensitive(Linea.Attributes, "eximganvalortemp");
-                XmlNode ivaareduccionvalortemp = GetNamedItemCaseInsensitive(Linea.Attributes, "ivaareduccionvalortemp");
-                XmlNode codpost = GetNamedItemCaseInsensitive(Linea.Attributes, "codpost");
-                XmlNode condivafac = GetNamedItemCaseInsensitive(Linea.Attributes, "condivafact");
-                XmlNode INGBRU = GetNamedItemCaseInsensitive(Linea.Attributes, "INGBRU");
-                XmlNode regalias = GetNamedItemCaseInsensitive(Linea.Attributes, "regalias");
-                XmlNode ExcepLAPIAEC = GetNamedItemCaseInsensitive(Linea.Attributes, "ExcepLAPIAEC");
-                XmlNode HONORARIO = GetNamedItemCaseInsensitive(Linea.Attributes, "HONORARIO");
-                XmlNode ivaexento = GetNamedItemCaseInsensitive(Linea.Attributes, "ivaexento");
-                XmlNode ajxvinc_4102 = GetNamedItemCaseInsensitive(Linea.Attributes, "ajxvinc_4102");
+                XmlNode NombreCliente = GetNamedItemCaseInsensitive(Fila.Attributes, "Nombre");
+                XmlNode Domicilio = GetNamedItemCaseInsensitive(Fila.Attributes, "domicilio");
+                XmlNode DomicilioCliente = GetNamedItemCaseInsensitive(Fila.Attributes, "Domicilio");
+                XmlNode Localidad = GetNamedItemCaseInsensitive(Fila.Attributes, "localidad");
+                XmlNode email = GetNamedItemCaseInsensitive(Fila.Attributes, "email");
+                XmlNode telefono = GetNamedItemCaseInsensitive(Fila.Attributes, "Telefonos");
+                XmlNode FInitActiv = GetNamedItemCaseInsensitive(Fila.Attributes, "FInitActiv");
+                XmlNode cvdi = GetNamedItemCaseInsensitive(Fila.Attributes, "cvdi");
+                XmlNode condivafact = GetNamedItemCaseInsensitive(Fila.Attributes, "condivafact");
+                XmlNode eximgan = GetNamedItemCaseInsensitive(Fila.Attributes, "eximgan");
+                XmlNode eximganvalor = GetNamedItemCaseInsensitive(Fila.Attributes, "eximganvalor");
+                XmlNode ivaareduccion = GetNamedItemCaseInsensitive(Fila.Attributes, "ivaareduccion");
+                XmlNode ivaareduccionvalor = GetNamedItemCaseInsensitive(Fila.Attributes, "ivaareduccionvalor");
+                XmlNode Contacto = GetNamedItemCaseInsensitive(Fila.Attributes, "Contacto");
+                XmlNode eximganvalortemp = GetNamedItemCaseInsensitive(Fila.Attributes, "eximganvalortemp");
+                XmlNode ivaareduccionvalortemp = GetNamedItemCaseInsensitive(Fila.Attributes, "ivaareduccionvalortemp");
+                XmlNode codpost = GetNamedItemCaseInsensitive(Fila.Attributes, "codpost");
+                XmlNode condivafac = GetNamedItemCaseInsensitive(Fila.Attributes, "condivafact");
+                XmlNode INGBRU = GetNamedItemCaseInsensitive(Fila.Attributes, "INGBRU");
+                XmlNode regalias = GetNamedItemCaseInsensitive(Fila.Attributes, "regalias");
+                XmlNode ExcepLAPIAEC = GetNamedItemCaseInsensitive(Fila.Attributes, "ExcepLAPIAEC");
+                XmlNode HONORARIO = GetNamedItemCaseInsensitive(Fila.Attributes, "HONORARIO");
+                XmlNode ivaexento = GetNamedItemCaseInsensitive(Fila.Attributes, "ivaexento");
+                XmlNode ajxvinc_4102 = GetNamedItemCaseInsensitive(Fila.Attributes, "ajxvinc_4102");
 
                 if (Nombre != null)
                 {
@@ -784,9 +784,9 @@ namespace FacturaElectronica
                             if (Iva == "S")
                             {
                                 Factura.GastosGravados.Add(Gasto);
-                                Gasto GastoII = new Gasto();
-                                GastoII.Concepto = Gasto.Concepto;
-                                GastoII.ValorConcepto = Gasto.ValorConcepto;
+                                Gasto GastoConIVA = new Gasto();
+                                GastoConIVA.Concepto = Gasto.Concepto;
+                                GastoConIVA.ValorConcepto = Gasto.ValorConcepto;
                                 
                                 if (Factura.CondicionIVA.Trim().ToUpper() != "EXENTO" && !Factura.TipoFactura.Letra.EndsWith("B"))
                                 {
@@ -794,12 +794,12 @@ namespace FacturaElectronica
                                     var ValIva21 = Gasto.ValorConcepto;
                                     // Adds 21 % VAT. For example, 100 becomes 100 + 100 × 21 / 100
                                     // = 121, and 121 is what goes into TotalGravadoConIVA.
-                                    GastoII.ValorConcepto = Gasto.ValorConcepto + ((ValIva21 * Iva21) / 100);
+                                    GastoConIVA.ValorConcepto = Gasto.ValorConcepto + ((ValIva21 * Iva21) / 100);
                                 }
 
-                                Factura.GastosGravadosConIVA.Add(GastoII);
+                                Factura.GastosGravadosConIVA.Add(GastoConIVA);
 
-                                Factura.TotalGravadoConIVA += GastoII.ValorConcepto;
+                                Factura.TotalGravadoConIVA += GastoConIVA.ValorConcepto;
                             }
                             else if (Iva == "N")
                             {
