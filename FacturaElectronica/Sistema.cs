@@ -247,7 +247,6 @@ namespace FacturaElectronica
                 }
 
                 // Fila is null when the file has no row, so a client file needs at least one row.
-                XmlNode Cuit = GetNamedItemCaseInsensitive(Fila.Attributes, "Cuit");
                 XmlNode Nombre = GetNamedItemCaseInsensitive(Fila.Attributes, "nombre");
                 // Lookups ignore case, so "nombre" and "Nombre" match the same attribute. The
                 // second assignment below writes the same value again.
@@ -255,26 +254,7 @@ namespace FacturaElectronica
                 XmlNode Domicilio = GetNamedItemCaseInsensitive(Fila.Attributes, "domicilio");
                 XmlNode DomicilioCliente = GetNamedItemCaseInsensitive(Fila.Attributes, "Domicilio");
                 XmlNode Localidad = GetNamedItemCaseInsensitive(Fila.Attributes, "localidad");
-                XmlNode email = GetNamedItemCaseInsensitive(Fila.Attributes, "email");
-                XmlNode telefono = GetNamedItemCaseInsensitive(Fila.Attributes, "Telefonos");
-                XmlNode FInitActiv = GetNamedItemCaseInsensitive(Fila.Attributes, "FInitActiv");
-                XmlNode cvdi = GetNamedItemCaseInsensitive(Fila.Attributes, "cvdi");
-                XmlNode condivafact = GetNamedItemCaseInsensitive(Fila.Attributes, "condivafact");
-                XmlNode eximgan = GetNamedItemCaseInsensitive(Fila.Attributes, "eximgan");
-                XmlNode eximganvalor = GetNamedItemCaseInsensitive(Fila.Attributes, "eximganvalor");
-                XmlNode ivaareduccion = GetNamedItemCaseInsensitive(Fila.Attributes, "ivaareduccion");
-                XmlNode ivaareduccionvalor = GetNamedItemCaseInsensitive(Fila.Attributes, "ivaareduccionvalor");
-                XmlNode Contacto = GetNamedItemCaseInsensitive(Fila.Attributes, "Contacto");
-                XmlNode eximganvalortemp = GetNamedItemCaseInsensitive(Fila.Attributes, "eximganvalortemp");
-                XmlNode ivaareduccionvalortemp = GetNamedItemCaseInsensitive(Fila.Attributes, "ivaareduccionvalortemp");
-                XmlNode codpost = GetNamedItemCaseInsensitive(Fila.Attributes, "codpost");
                 XmlNode condivafac = GetNamedItemCaseInsensitive(Fila.Attributes, "condivafact");
-                XmlNode INGBRU = GetNamedItemCaseInsensitive(Fila.Attributes, "INGBRU");
-                XmlNode regalias = GetNamedItemCaseInsensitive(Fila.Attributes, "regalias");
-                XmlNode ExcepLAPIAEC = GetNamedItemCaseInsensitive(Fila.Attributes, "ExcepLAPIAEC");
-                XmlNode HONORARIO = GetNamedItemCaseInsensitive(Fila.Attributes, "HONORARIO");
-                XmlNode ivaexento = GetNamedItemCaseInsensitive(Fila.Attributes, "ivaexento");
-                XmlNode ajxvinc_4102 = GetNamedItemCaseInsensitive(Fila.Attributes, "ajxvinc_4102");
 
                 if (Nombre != null)
                 {
@@ -376,7 +356,6 @@ namespace FacturaElectronica
                 XmlNode INTIVAA = GetNamedItemCaseInsensitive(Fila.Attributes, "INTIVAA");
                 XmlNode INTIVAB = GetNamedItemCaseInsensitive(Fila.Attributes, "INTIVAB");
                 XmlNode INTORD = GetNamedItemCaseInsensitive(Fila.Attributes, "INTORD");
-                XmlNode INTMHABER = GetNamedItemCaseInsensitive(Fila.Attributes, "INTMHABER");
                 XmlNode CCCIDX = GetNamedItemCaseInsensitive(Fila.Attributes, "CCCIDX");
                 XmlNode ADLTCE = GetNamedItemCaseInsensitive(Fila.Attributes, "ADLTCE");
                 XmlNode IMPUTAR = GetNamedItemCaseInsensitive(Fila.Attributes, "IMPUTAR");
@@ -471,7 +450,6 @@ namespace FacturaElectronica
             {
                 Linea = "ExisteAdelantos";
                 XmlDocument Documento = new XmlDocument();
-                List<XmlNode> Filas = new List<XmlNode>();
                 Documento.Load(AdelantosXML);
                 XmlNode FacturaXml = Documento.SelectSingleNode("xml");
                 XmlNode DataXml = null;
@@ -567,7 +545,6 @@ namespace FacturaElectronica
             {
                 Linea = "ExisteGravamenes";
                 XmlDocument Documento = new XmlDocument();
-                List<XmlNode> Filas = new List<XmlNode>();
                 Documento.Load(GravamenesXML);
                 XmlNode FacturaXml = Documento.SelectSingleNode("xml");
                 XmlNode DataXml = null;
@@ -625,7 +602,6 @@ namespace FacturaElectronica
             {
                 Linea = "ExisteDatos";
                 XmlDocument Documento = new XmlDocument();
-                List<XmlNode> Filas = new List<XmlNode>();
                 Documento.Load(DatosXML);
                 XmlNode FacturaXml = Documento.SelectSingleNode("xml");
                 XmlNode DataXml = null;
@@ -684,7 +660,6 @@ namespace FacturaElectronica
             {
                 Linea = "ExisteGastos";
                 XmlDocument Documento = new XmlDocument();
-                List<XmlNode> Filas = new List<XmlNode>();
                 Documento.Load(GastosXML);
                 XmlNode FacturaXml = Documento.SelectSingleNode("xml");
                 XmlNode DataXml = null;
@@ -772,7 +747,6 @@ namespace FacturaElectronica
                                 // CONDICIONIVA in the print file.
                                 if (Factura.CondicionIVA.Trim().ToUpper() == "EXENTO")
                                 {
-                                    var Iva21 = new decimal(21) / new decimal(100);
                                     GastoEx.ValorConcepto= Gasto.ValorConcepto;
                                 }
 
@@ -790,11 +764,10 @@ namespace FacturaElectronica
                                 
                                 if (Factura.CondicionIVA.Trim().ToUpper() != "EXENTO" && !Factura.TipoFactura.Letra.EndsWith("B"))
                                 {
-                                    var Iva21 = new decimal(21);
-                                    var ValIva21 = Gasto.ValorConcepto;
+                                    decimal Iva21 = 21;
                                     // Adds 21 % VAT. For example, 100 becomes 100 + 100 × 21 / 100
                                     // = 121, and 121 is what goes into TotalGravadoConIVA.
-                                    GastoConIVA.ValorConcepto = Gasto.ValorConcepto + ((ValIva21 * Iva21) / 100);
+                                    GastoConIVA.ValorConcepto = Gasto.ValorConcepto + Gasto.ValorConcepto * Iva21 / 100;
                                 }
 
                                 Factura.GastosGravadosConIVA.Add(GastoConIVA);
