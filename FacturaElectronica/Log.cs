@@ -28,15 +28,7 @@ namespace FacturaElectronica
 		{
 			Log.CreateDirectory();
 			string nameFile = Log.GetNameFile();
-			string text = "";
-			text = string.Concat(new object[]
-			{
-				text,
-				DateTime.Now,
-				" - ",
-				sLog,
-				Environment.NewLine
-			});
+			string text = DateTime.Now + " - " + sLog + Environment.NewLine;
 			// True appends, so each call adds one line to that day's file.
 			StreamWriter streamWriter = new StreamWriter(Log.Path + "/" + nameFile, true);
 			try
