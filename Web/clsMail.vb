@@ -117,7 +117,7 @@ Public Class clsMail
                          ByVal Asunto As String, _
                          ByVal Cuerpo As String, _
                          ByVal PrioridadAlta As Boolean, _
-                         ByVal ServidorMail As String, _
+                         ByVal ServidorMail As Servidor, _
                          ByVal CuerpoHTML As Boolean, _
                          ByVal ArchivosAdjuntos As List(Of System.Net.Mail.Attachment))
 
@@ -275,7 +275,7 @@ Public Class clsMail
 
         Dim pop3 As New POP3()
         Dim cont As String
-        Dim mmm As clsMail.Mail
+        Dim MailRecibido As clsMail.Mail
         Dim analizador As New Mensaje()
 
         Dim ListMail As New List(Of clsMail.Mail)
@@ -292,15 +292,15 @@ Public Class clsMail
 
                 cont = pop3.ObtenerMensajeMail(msgNumber)
 
-                mmm = New clsMail.Mail()
+                MailRecibido = New clsMail.Mail()
 
-                mmm.Remitente = analizador.ParsearEmail(cont, "From:")
+                MailRecibido.Remitente = analizador.ParsearEmail(cont, "From:")
 
-                mmm.Asunto = analizador.ParsearEmail(cont, "Subject:")
+                MailRecibido.Asunto = analizador.ParsearEmail(cont, "Subject:")
 
-                mmm.Destinatario = analizador.ParsearEmail(cont, "To:")
+                MailRecibido.Destinatario = analizador.ParsearEmail(cont, "To:")
 
-                mmm.Cuerpo = (analizador.ParsearBody)
+                MailRecibido.Cuerpo = (analizador.ParsearBody)
 
                 Dim Fecha As String = ""
                 Fecha = analizador.ParsearEmail(cont, "Date:")
@@ -311,13 +311,13 @@ Public Class clsMail
 
                 Fecha = Trim(Fecha)
 
-                If Not DateTime.TryParse(Fecha, mmm.Fecha) Then
-                    mmm.Fecha = Nothing
+                If Not DateTime.TryParse(Fecha, MailRecibido.Fecha) Then
+                    MailRecibido.Fecha = Nothing
                 End If
 
-                mmm.Contenido = cont
+                MailRecibido.Contenido = cont
 
-                ListMail.Add(mmm)
+                ListMail.Add(MailRecibido)
 
             Next msgNumber
         End If
