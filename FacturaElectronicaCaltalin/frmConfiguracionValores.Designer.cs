@@ -103,7 +103,7 @@ namespace FacturaElectronicaCaltalin
             this.chkMostrarSaldoRecibo.TabIndex = 6;
             this.chkMostrarSaldoRecibo.Text = "Utilizar saldo del recibo";
             this.chkMostrarSaldoRecibo.UseVisualStyleBackColor = true;
-            this.chkMostrarSaldoRecibo.CheckedChanged += new System.EventHandler(this.checkBox1_CheckedChanged);
+            this.chkMostrarSaldoRecibo.CheckedChanged += new System.EventHandler(this.chkMostrarSaldoRecibo_CheckedChanged);
             // 
             // pictureBox1
             // 

@@ -151,7 +151,7 @@ namespace FacturaElectronicaCaltalin
             }
         }
 
-        private void checkBox1_CheckedChanged(object sender, EventArgs e)
+        private void chkMostrarSaldoRecibo_CheckedChanged(object sender, EventArgs e)
         {
 
         }
